@@ -1,6 +1,6 @@
 Public Class TagWindow
 
-    Public Sub New(ByRef ms As MemoryStream.MemStream, ByRef tTag As HaloMemoryMap.MemoryTag, ByRef map As HaloMemoryMap)
+    Public Sub New(ByRef ms As MemoryStream.MemStream, ByRef tTag As HaloMap.Halo1Tag, ByRef map As HaloMap.MemoryMap)
         ' Constructor
 
         Dim tagPlugin As pluginGUI.PluginGUI
