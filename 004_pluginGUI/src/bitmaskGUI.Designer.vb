@@ -33,6 +33,7 @@ Partial Class bitmaskGUI
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Bits.FormattingEnabled = True
+        Me.Bits.IntegralHeight = False
         Me.Bits.Location = New System.Drawing.Point(6, 19)
         Me.Bits.Name = "Bits"
         Me.Bits.Size = New System.Drawing.Size(288, 4)

@@ -111,10 +111,10 @@ Public Class dependencyGUI
         ' The MDI parent's Tag holds the open tag windows keyed "class;name", so each tag gets at
         ' most one window.
         openForms = CType(Me.ParentForm.MdiParent.Tag, Dictionary(Of String, Form))
-        ' A new window opens only if the tag exists, plugins\<class>.ent exists relative to the
+        ' A new window opens only if the tag exists, plugins/<class>.ent exists relative to the
         ' working directory, and no window is open for the key. Otherwise an open one is brought
         ' to the front.
-        If map.TagsByName.ContainsKey(CBclass.Text + ";" + CBpath.Text) And FileIO.FileSystem.FileExists("plugins\" + CBclass.Text + ".ent") And openForms.ContainsKey(CBclass.Text + ";" + CBpath.Text) = False Then
+        If map.TagsByName.ContainsKey(CBclass.Text + ";" + CBpath.Text) And FileIO.FileSystem.FileExists("plugins/" + CBclass.Text + ".ent") And openForms.ContainsKey(CBclass.Text + ";" + CBpath.Text) = False Then
             Dim ttag As HaloMap.Halo1Tag
             ttag = map.TagCache(map.TagsByName(CBclass.Text + ";" + CBpath.Text))
             Dim tmpfrm As New TagWindow(MStream, ttag, map)

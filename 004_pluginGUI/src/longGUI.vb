@@ -25,6 +25,7 @@ Public Class longGUI
         ' Str adds a leading space before non-negative numbers, which Val skips. This keeps
         ' lastSave equal to what TextChanged parses from the same text.
         lastSave = Val(tb1.Text)
+        tb1.BackColor = Color.White
         enable()
     End Sub
     Public Sub enable(Optional ByVal bool As Boolean = True)
