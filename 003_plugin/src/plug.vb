@@ -2,7 +2,7 @@ Imports System.Xml
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Turns the top-level nodes of a layout document into editor controls stacked on a host container,
+''' Turns the root's children of a layout document into editor controls stacked on a host container,
 ''' each bound to an address in a shared memory stream. Every address is the stream position at
 ''' entry plus the node's "offset" attribute, and each control keeps the stream so it can write
 ''' edits back later. The element name picks the control type. Bitmask and enum controls get the
@@ -24,35 +24,35 @@ Public Class Plug
         Dim tmpstring32GUI As string32GUI
         Dim i As Integer
         Dim node As xml.XmlNode
-        For i = 0 To xdoc.ChildNodes.Count - 1
-            node = xdoc.ChildNodes.Item(i)
+        For i = 0 To xdoc.ChildNodes(0).ChildNodes.Count - 1
+            node = xdoc.ChildNodes(0).ChildNodes.Item(i)
             Select Case node.Name
 
                 Case "bitmask8"
-                    tmpbitmaskGUI = New bitmaskGUI()
+                    tmpbitmaskGUI = New bitmaskGUI(MS, node, 8)
                     ' Every control case keeps the same order: attach to the host, load from the
                     ' stream, create, place at pos, then advance pos by the control's height.
                     tmpbitmaskGUI.Parent = BackControl
                     ' Val reads the leading number of the attribute text, so "12" gives 12 and
                     ' non-numeric text gives 0. A node without "offset" makes GetNamedItem return
-                    ' Nothing, and this line throws. The last argument is the field width in bits.
-                    tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value), MS, node, 8)
+                    ' Nothing, and this line throws. The field width in bits went to the constructor.
+                    tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value))
                     tmpbitmaskGUI.CreateControl()
                     tmpbitmaskGUI.Location = pos
                     pos.Y = pos.Y + tmpbitmaskGUI.Size.Height
 
                 Case "bitmask16"
-                    tmpbitmaskGUI = New bitmaskGUI()
+                    tmpbitmaskGUI = New bitmaskGUI(MS, node, 16)
                     tmpbitmaskGUI.Parent = BackControl
-                    tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value), MS, node, 16)
+                    tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value))
                     tmpbitmaskGUI.CreateControl()
                     tmpbitmaskGUI.Location = pos
                     pos.Y = pos.Y + tmpbitmaskGUI.Size.Height
 
                 Case "bitmask32"
-                    tmpbitmaskGUI = New bitmaskGUI()
+                    tmpbitmaskGUI = New bitmaskGUI(MS, node, 32)
                     tmpbitmaskGUI.Parent = BackControl
-                    tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value), MS, node, 32)
+                    tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value))
                     tmpbitmaskGUI.CreateControl()
                     tmpbitmaskGUI.Location = pos
                     pos.Y = pos.Y + tmpbitmaskGUI.Size.Height
@@ -106,11 +106,10 @@ Public Class Plug
                     tmpshortGUI.Location = pos
                     pos.Y = pos.Y + tmpshortGUI.Size.Height
                 Case "string32"
-                    tmpstring32GUI = New string32GUI()
+                    tmpstring32GUI = New string32GUI(MS, node)
                     tmpstring32GUI.Parent = BackControl
-                    tmpstring32GUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value), MS)
+                    tmpstring32GUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value))
                     tmpstring32GUI.CreateControl()
-                    tmpstring32GUI.LBname.Text = node.Attributes.GetNamedItem("name").Value
                     tmpstring32GUI.Location = pos
                     pos.Y = pos.Y + tmpstring32GUI.Size.Height
 
