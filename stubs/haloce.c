@@ -34,7 +34,7 @@ int main(int argc, char **argv)
         return 1;
     }
     fclose(image);
-    printf("haloce: %ld bytes of %s at 0x%lx\n", size, argv[1], address);
+    printf("haloce: %ld bytes of %s at %p\n", size, argv[1], (void *)memory);
     fflush(stdout);
     for (;;)
         pause();

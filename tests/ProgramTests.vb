@@ -165,7 +165,9 @@ Public Class ProgramTests
     <Fact>
     Public Sub DependencyWritesTheChosenTagAndOpensIt()
         Dim dependency As Control = OpenRows("weap", PistolTag)(10)
-        CType(Game.Find(dependency, "CBpath"), ComboBox).SelectedItem = "weapons\rifle\bullet"
+        Dim paths As ComboBox = Game.Find(dependency, "CBpath")
+        Assert.Equal({"weapons\pistol\bullet", "weapons\rifle\bullet"}, paths.Items.Cast(Of String))
+        paths.SelectedItem = "weapons\rifle\bullet"
         Dim expected As New List(Of Byte)(System.Text.Encoding.ASCII.GetBytes("jorp"))
         expected.AddRange(BitConverter.GetBytes(RifleBulletName))
         expected.AddRange(BitConverter.GetBytes(0))

@@ -58,8 +58,8 @@ Public Class dependencyGUI
             temp.Clear()
             Dim temparray As String()
             temparray = map.TagsByClass(tTag.Class1)
+            ' Selecting the class has already listed its tags in CBpath.
             For x As Integer = 0 To temparray.Length - 1
-                CBpath.Items.Add(temparray(x))
                 temp.Add(temparray(x), x)
             Next
             ' Setting SelectedIndex raises CBpath_SelectedIndexChanged, so loading rewrites the
