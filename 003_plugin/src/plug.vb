@@ -35,7 +35,7 @@ Public Class Plug
                     tmpbitmaskGUI.Parent = BackControl
                     ' Val reads the leading number of the attribute text, so "12" gives 12 and
                     ' non-numeric text gives 0. A node without "offset" makes GetNamedItem return
-                    ' Nothing, and this line throws. The field width in bits went to the constructor.
+                    ' Nothing, and this line throws. The constructor took the width in bits.
                     tmpbitmaskGUI.LoadControl(basepos + Val(node.Attributes.GetNamedItem("offset").Value))
                     tmpbitmaskGUI.CreateControl()
                     tmpbitmaskGUI.Location = pos
