@@ -64,7 +64,7 @@ Public Class PluginTests
             Assert.Equal({3, 0, 2, 0, 0, 0, 0, 0}, game.Memory(&H200, 8))
             Assert.Equal(2.5F, game.MemoryFloat(&H208))
             Assert.Equal(-4, game.MemoryInt32(&H20C))
-            Assert.Equal({7, 0, 0, 0, &H67, &H75, &H6E, &H65}, game.Memory(&H210, 8))
+            Assert.Equal({7, 0, 0, 0, &H67, &H75, &H6E, 0}, game.Memory(&H210, 8))
         End Using
     End Sub
 

@@ -125,7 +125,10 @@ Public Class ProgramTests
     <Fact>
     Public Sub TextRowsWriteOnEnterAndShowRedUntilThen()
         Dim rows = OpenRows("weap", PistolTag)
-        EnterWrites(rows(0), "TextBox1", "magnum", Pistol, {&H6D, &H61, &H67, &H6E, &H75, &H6D, 0})
+        ' A longer text keeps to its 32 bytes; a shorter one leaves zeros, not the older text's tail.
+        EnterWrites(rows(0), "TextBox1", New String("x"c, 40), Pistol + 31, {&H78, 0, 0, &H90, &H40})
+        EnterWrites(rows(0), "TextBox1", "gun", Pistol, {&H67, &H75, &H6E, 0, 0, 0, 0})
+        Assert.Equal(New Byte(28) {}, Game.Memory(Pistol + 3, 29))
         EnterWrites(rows(1), "tb1", "7.25", Pistol + &H20, BitConverter.GetBytes(7.25F))
         EnterWrites(rows(2), "tb1", "40", Pistol + &H24, {40, 0, 0, 0, 8})
         EnterWrites(rows(3), "tb1", "9", Pistol + &H28, {9, 0, 2})

@@ -48,12 +48,13 @@ Public Class string32GUI
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         Dim temp As String = TextBox1.Text
         If temp.Length > 32 Then
-            temp = temp.Remove(31, 1)
+            temp = temp.Remove(32)
         End If
         If e.KeyCode = Keys.Enter Then
             ' The stream is shared with the other rows, so its position is reset before writing.
             MStream.Position = MemoryAddress
-            MStream.WriteString(temp)
+            ' Zeros fill the rest of the 32 bytes, so no tail of an older, longer text stays.
+            MStream.WriteString(temp.PadRight(32, Chr(0)))
             ' The red state compares against lastSave, so it must hold what was written.
             lastSave = temp
             TextBox1.BackColor = Color.White
