@@ -28,7 +28,8 @@ Public Class ProgramTests
         Game.PutInt32(Pistol + &H4C, 2)
         Game.PutInt32(Pistol + &H50, Game.Index + &H600)
         Game.Put(&H600, 120, 0, 12, 0)
-        Game.Put(&H610, 60, 0, 8, 0, 0, 0, 0, &H40, 1, 0, 0, 0, 16)
+        Game.Put(&H60A, 1)
+        Game.Put(&H610, 60, 0, 8, 0, 0, 0, 0, &H40, 1, 0, 2, 0, 16)
         Game.PutDependency(&H480 + &H2C, "snd!", impactName, &HE1780004)
         ' The rifle's projectile names an ident that no tag has.
         Game.PutDependency(&H33C, "proj", bulletName, &H12345678)
@@ -193,10 +194,25 @@ Public Class ProgramTests
         Dim struct As Control = OpenRows("weap", PistolTag)(11)
         CType(Game.Find(struct, "GBname").Controls("ComboBox1"), ComboBox).SelectedIndex = 1
         Dim fields = Game.Find(struct, "BackPanel").Controls
-        Assert.Equal({60, 8, 2, 16}, {Val(Game.Find(fields(0), "tb1").Text), Val(Game.Find(fields(1), "tb1").Text), Val(Game.Find(fields(2), "tb1").Text), Val(Game.Find(fields(4), "tb1").Text)})
+        Assert.Equal({60, 8, 2, 16}, {Val(Game.Find(fields(0), "tb1").Text), Val(Game.Find(fields(1), "tb1").Text), Val(Game.Find(fields(2), "tb1").Text), Val(Game.Find(fields(5), "tb1").Text)})
         Assert.Equal("drum", Game.Find(fields(3), "ComboBox1").Text)
         Game.Enter(fields(1), "tb1", "5")
         Assert.Equal({12, 0}, Game.Memory(&H602, 2))
         Assert.Equal({5, 0}, Game.Memory(&H612, 2))
+    End Sub
+
+    <Fact>
+    Public Sub StructBitmaskFlipsTheBitAtItsOffsetAndChoosingWritesNothing()
+        Dim struct As Control = OpenRows("weap", PistolTag)(11)
+        Dim entries As ComboBox = Game.Find(struct, "GBname").Controls("ComboBox1")
+        entries.SelectedIndex = 1
+        Dim flags As Control = Game.Find(struct, "BackPanel").Controls(4)
+        Assert.Equal({1}, Checked(flags))
+        Flag(flags, 0, True)
+        Assert.Equal({60, 0, 8, 0, 0, 0, 0, &H40, 1, 0, 3, 0}, Game.Memory(&H610, 12))
+        Dim before() As Byte = Game.Memory(&H600, 32)
+        entries.SelectedIndex = 0
+        Assert.Equal({0}, Checked(flags))
+        Assert.Equal(before, Game.Memory(&H600, 32))
     End Sub
 End Class

@@ -158,9 +158,7 @@ Public Class ReflexiveGUI
         For i As Integer = 0 To Children.Count - 1
             If TypeOf Children(i) Is bitmaskGUI Then
                 Dim o As bitmaskGUI = CType(Children(i), bitmaskGUI)
-                ' Bitmask children receive the entry start itself. No offset attribute is added
-                ' here.
-                o.LoadControl(Index)
+                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is CharGUI Then
                 Dim o As CharGUI = CType(Children(i), CharGUI)
                 ' Offsets are written as "0x1C". Replacing the prefix with "&h" lets CDbl parse

@@ -59,11 +59,14 @@ Public Class bitmaskGUI
         End Select
 
         Dim tmpnode As Xml.XmlNode
+        ' Showing what memory holds is no edit, so the write on check is held off meanwhile.
+        RemoveHandler Bits.ItemCheck, AddressOf Bits_ItemCheck
         For num As Integer = 0 To node.ChildNodes.Count - 1
             tmpnode = node.ChildNodes(num)
             ' The value attribute counts bits from the top: value 3 checks bit 28.
             Bits.SetItemChecked(num, CheckBit(31 - tmpnode.Attributes.GetNamedItem("value").Value, Content))
         Next
+        AddHandler Bits.ItemCheck, AddressOf Bits_ItemCheck
         enable(True)
     End Sub
 
@@ -98,7 +101,7 @@ Public Class bitmaskGUI
             Case 32
                 tmpint = MStream.ReadInt32
         End Select
-        tmpint = ToggleBit(tmpint, Bits.SelectedIndex)
+        tmpint = ToggleBit(tmpint, 31 - node.ChildNodes(e.Index).Attributes.GetNamedItem("value").Value)
 
         ' The read moved the position, so it is reset before writing.
         MStream.Position = MemoryAddress
