@@ -46,7 +46,7 @@ Public Class floatGUI
     End Sub
 
     Private Sub tb1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tb1.TextChanged
-        If lastSave <> Val(tb1.Text) Then
+        If lastSave <> CSng(Val(tb1.Text)) Then
             tb1.BackColor = Color.Red
         Else
             tb1.BackColor = Color.White
