@@ -29,7 +29,8 @@ Public Class ProgramTests
         Game.PutInt32(Pistol + &H50, Game.Index + &H600)
         Game.Put(&H600, 120, 0, 12, 0)
         Game.Put(&H60A, 1)
-        Game.Put(&H610, 60, 0, 8, 0, 0, 0, 0, &H40, 1, 0, 2, 0, 16)
+        Game.Put(&H610, 60, 0, 8, 0, 0, 0, 0, &H40, 1, 0, 2, 0)
+        Game.PutInt32(&H61C, &HB2D05E00)
         Game.PutDependency(&H480 + &H2C, "snd!", impactName, &HE1780004)
         ' The rifle's projectile names an ident that no tag has.
         Game.PutDependency(&H33C, "proj", bulletName, &H12345678)
@@ -131,9 +132,15 @@ Public Class ProgramTests
         EnterWrites(rows(0), "TextBox1", "gun", Pistol, {&H67, &H75, &H6E, 0, 0, 0, 0})
         Assert.Equal(New Byte(28) {}, Game.Memory(Pistol + 3, 29))
         EnterWrites(rows(1), "tb1", "7.25", Pistol + &H20, BitConverter.GetBytes(7.25F))
-        EnterWrites(rows(2), "tb1", "40", Pistol + &H24, {40, 0, 0, 0, 8})
+        EnterWrites(rows(2), "tb1", "3000000000", Pistol + &H24, {0, &H5E, &HD0, &HB2, 8})
         EnterWrites(rows(3), "tb1", "9", Pistol + &H28, {9, 0, 2})
         EnterWrites(rows(4), "tb1", "3", Pistol + &H2A, {3, 0, 1})
+        ' A number that the field can't hold writes nothing, and the box stays red.
+        For Each row In {rows(3), rows(4)}
+            Game.Enter(row, "tb1", "70000")
+            Assert.Equal(Color.Red, Game.Find(row, "tb1").BackColor)
+        Next
+        Assert.Equal({9, 0, 3}, Game.Memory(Pistol + &H28, 3))
     End Sub
 
     <Fact>
@@ -194,7 +201,7 @@ Public Class ProgramTests
         Dim struct As Control = OpenRows("weap", PistolTag)(11)
         CType(Game.Find(struct, "GBname").Controls("ComboBox1"), ComboBox).SelectedIndex = 1
         Dim fields = Game.Find(struct, "BackPanel").Controls
-        Assert.Equal({60, 8, 2, 16}, {Val(Game.Find(fields(0), "tb1").Text), Val(Game.Find(fields(1), "tb1").Text), Val(Game.Find(fields(2), "tb1").Text), Val(Game.Find(fields(5), "tb1").Text)})
+        Assert.Equal({60, 8, 2, 3000000000.0}, {Val(Game.Find(fields(0), "tb1").Text), Val(Game.Find(fields(1), "tb1").Text), Val(Game.Find(fields(2), "tb1").Text), Val(Game.Find(fields(5), "tb1").Text)})
         Assert.Equal("drum", Game.Find(fields(3), "ComboBox1").Text)
         Game.Enter(fields(1), "tb1", "5")
         Assert.Equal({12, 0}, Game.Memory(&H602, 2))

@@ -41,7 +41,7 @@ Public Class colorByteRGB
     End Sub
 
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(TextBox1.Text) >= 0 AndAlso Val(TextBox1.Text) <= Byte.MaxValue Then
             ' Position is reset before every write because the stream is shared and sits wherever
             ' the last read or write left it. Text Val can't parse writes 0.
             MStream.Position = MemoryAddress + 1
@@ -50,7 +50,7 @@ Public Class colorByteRGB
     End Sub
 
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(TextBox2.Text) >= 0 AndAlso Val(TextBox2.Text) <= Byte.MaxValue Then
             ' Offset +2, the second byte read in LoadControl.
             MStream.Position = MemoryAddress + 2
             MStream.WriteInt8(Val(TextBox2.Text))
@@ -58,7 +58,7 @@ Public Class colorByteRGB
     End Sub
 
     Private Sub TextBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(TextBox3.Text) >= 0 AndAlso Val(TextBox3.Text) <= Byte.MaxValue Then
             ' Offset +3, the third byte read in LoadControl.
             MStream.Position = MemoryAddress + 3
             MStream.WriteInt8(Val(TextBox3.Text))

@@ -24,7 +24,7 @@ Public Class shortGUI
 
 
     Private Sub tb1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tb1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(tb1.Text) >= Short.MinValue AndAlso Val(tb1.Text) <= Short.MaxValue Then
             ' Position is set again because the shared stream may have moved since loading; "7x"
             ' writes 7 and unparseable text writes 0.
             MStream.Position = MemoryAddress + 0

@@ -47,7 +47,7 @@ Public Class CharGUI
     Private Sub tb1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tb1.KeyDown
         'Check if enter is hit
 
-        If (e.KeyCode = Windows.Forms.Keys.Enter) Then
+        If (e.KeyCode = Windows.Forms.Keys.Enter) AndAlso Val(tb1.Text) >= 0 AndAlso Val(tb1.Text) <= Byte.MaxValue Then
             MStream.Position = MemoryAddress + 0
             ' Val gives 0 for text that is not a number.
             MStream.WriteInt8(Val(tb1.Text))

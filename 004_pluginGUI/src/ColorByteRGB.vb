@@ -34,20 +34,20 @@ Public Class colorByteRGB
     Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         ' Only Enter commits a box. Val gives 0 for empty or non-numeric text, so that is what
         ' gets written.
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(TextBox1.Text) >= 0 AndAlso Val(TextBox1.Text) <= Byte.MaxValue Then
             MStream.Position = MemoryAddress + 1
             MStream.WriteInt8(Val(TextBox1.Text))
         End If
     End Sub
 
     Private Sub TextBox2_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(TextBox2.Text) >= 0 AndAlso Val(TextBox2.Text) <= Byte.MaxValue Then
             MStream.Position = MemoryAddress + 2
             MStream.WriteInt8(Val(TextBox2.Text))
         End If
     End Sub
     Private Sub TextBox3_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(TextBox3.Text) >= 0 AndAlso Val(TextBox3.Text) <= Byte.MaxValue Then
             MStream.Position = MemoryAddress + 3
             MStream.WriteInt8(Val(TextBox3.Text))
         End If

@@ -43,7 +43,7 @@ Public Class colorByteGUI
     ''' Writes only on Enter, and nothing marks unsaved text.
     ''' </summary>
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
-        If (e.KeyCode = Windows.Forms.Keys.Enter) Then
+        If (e.KeyCode = Windows.Forms.Keys.Enter) AndAlso Val(TextBox1.Text) >= 0 AndAlso Val(TextBox1.Text) <= Byte.MaxValue Then
             MStream.Position = (MemoryAddress + 0)
             ' An empty box writes 0, because Val of empty text is 0.
             MStream.WriteInt8(Val(TextBox1.Text))
@@ -51,21 +51,21 @@ Public Class colorByteGUI
     End Sub
 
     Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
-        If (e.KeyCode = Windows.Forms.Keys.Enter) Then
+        If (e.KeyCode = Windows.Forms.Keys.Enter) AndAlso Val(TextBox2.Text) >= 0 AndAlso Val(TextBox2.Text) <= Byte.MaxValue Then
             MStream.Position = (MemoryAddress + 1)
             MStream.WriteInt8(Val(TextBox2.Text))
         End If
     End Sub
 
     Private Sub TextBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
-        If (e.KeyCode = Windows.Forms.Keys.Enter) Then
+        If (e.KeyCode = Windows.Forms.Keys.Enter) AndAlso Val(TextBox3.Text) >= 0 AndAlso Val(TextBox3.Text) <= Byte.MaxValue Then
             MStream.Position = (MemoryAddress + 2)
             MStream.WriteInt8(Val(TextBox3.Text))
         End If
     End Sub
 
     Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown
-        If (e.KeyCode = Windows.Forms.Keys.Enter) Then
+        If (e.KeyCode = Windows.Forms.Keys.Enter) AndAlso Val(TextBox4.Text) >= 0 AndAlso Val(TextBox4.Text) <= Byte.MaxValue Then
             MStream.Position = (MemoryAddress + 3)
             MStream.WriteInt8(Val(TextBox4.Text))
         End If

@@ -5,7 +5,7 @@
 Public Class longGUI
     Public MemoryAddress As Integer
     Dim MStream As MemoryStream.MemStream
-    Dim lastSave As Integer
+    Dim lastSave As UInteger
     Public node As Xml.XmlNode
     Public Sub New(ByRef MS As MemoryStream.MemStream, ByRef Xnode As Xml.XmlNode)
 
@@ -34,7 +34,7 @@ Public Class longGUI
     End Sub
 
     Private Sub tb1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tb1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(tb1.Text) >= 0 AndAlso Val(tb1.Text) <= UInteger.MaxValue Then
             MStream.Position = MemoryAddress + 0
             MStream.WriteUInt32(Val(tb1.Text))
             lastSave = Val(tb1.Text)

@@ -36,7 +36,7 @@ Public Class shortGUI
     End Sub
 
     Private Sub tb1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tb1.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso Val(tb1.Text) >= 0 AndAlso Val(tb1.Text) <= UShort.MaxValue Then
             MStream.Position = MemoryAddress
             MStream.WriteUInt16(Val(tb1.Text))
             ' Edits are compared against the saved value, and a mismatch turns the box red.
