@@ -68,11 +68,11 @@ Public Class MemoryMap
             dCache.Class1 = Me.reverse(MStream.ReadString(4))
             dCache.Class2 = Me.reverse(MStream.ReadString(4))
             dCache.class3 = Me.reverse(MStream.ReadString(4))
-            dCache.Ident = CInt(MStream.ReadInt32)
-            dCache.NameOffset = CInt(MStream.ReadInt32)
-            dCache.TagOffset = CInt(MStream.ReadInt32)
-            dCache.Zero0 = CInt(MStream.ReadInt32)
-            dCache.Zero1 = CInt(MStream.ReadInt32)
+            dCache.Ident = MStream.ReadInt32
+            dCache.NameOffset = MStream.ReadInt32
+            dCache.TagOffset = MStream.ReadInt32
+            dCache.Zero0 = MStream.ReadInt32
+            dCache.Zero1 = MStream.ReadInt32
             ' NameOffset is an absolute stream position; each entry seeks its own header first, so
             ' moving away here does not disturb the loop.
             MStream.Position = dCache.NameOffset

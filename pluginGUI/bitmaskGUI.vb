@@ -75,8 +75,7 @@ Public Class bitmaskGUI
     End Sub
 
     Private Function CheckBit(ByVal BitNum As Integer, ByVal CheckNum As Integer) As Boolean
-        Dim Chk As Boolean = CheckNum And 2 ^ BitNum
-        Return Chk
+        Return CheckNum And 2 ^ BitNum
     End Function
 
     ''' <summary>

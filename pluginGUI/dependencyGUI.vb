@@ -124,9 +124,7 @@ Public Class dependencyGUI
             tmpfrm.Show()
             openForms.Add(ttag.Class1 + ";" + ttag.Name, tmpfrm)
         ElseIf openForms.ContainsKey(CBclass.Text + ";" + CBpath.Text) Then
-            Dim tmpfrm As Form
-            tmpfrm = openForms(CBclass.Text + ";" + CBpath.Text)
-            tmpfrm.Activate()
+            openForms(CBclass.Text + ";" + CBpath.Text).Activate()
         End If
 
     End Sub
