@@ -153,42 +153,42 @@ Public Class ReflexiveGUI
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         ' An entry's start is the block offset plus index times size. For example, with offset 256
         ' and size 12, the third entry (index 2) starts at 280.
-        Dim Index As Integer = Reflexive.offset + (ComboBox1.SelectedIndex * Reflexive.size)
+        Dim EntryAddress As Integer = Reflexive.offset + (ComboBox1.SelectedIndex * Reflexive.size)
 
         For i As Integer = 0 To Children.Count - 1
             If TypeOf Children(i) Is bitmaskGUI Then
                 Dim o As bitmaskGUI = CType(Children(i), bitmaskGUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is CharGUI Then
                 Dim o As CharGUI = CType(Children(i), CharGUI)
                 ' Offsets are written as "0x1C". Replacing the prefix with "&h" lets CDbl parse
                 ' them as hex, so "&h1C" becomes 28.
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is dependencyGUI Then
                 Dim o As dependencyGUI = CType(Children(i), dependencyGUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is enumGUI Then
                 Dim o As enumGUI = CType(Children(i), enumGUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is floatGUI Then
                 Dim o As floatGUI = CType(Children(i), floatGUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is longGUI Then
                 Dim o As longGUI = CType(Children(i), longGUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is ReflexiveGUI Then
                 Dim o As ReflexiveGUI = CType(Children(i), ReflexiveGUI)
                 ' The position must be set before the nested block header is read from the stream.
-                Mstream.Position = Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h"))
+                Mstream.Position = EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h"))
                 Dim Ref As New HaloMap.Reflexive(Mstream)
                 o.Reflexive = Ref
                 o.enable(True)
             ElseIf TypeOf Children(i) Is shortGUI Then
                 Dim o As shortGUI = CType(Children(i), shortGUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             ElseIf TypeOf Children(i) Is string32GUI Then
                 Dim o As string32GUI = CType(Children(i), string32GUI)
-                o.LoadControl(Index + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
+                o.LoadControl(EntryAddress + CDbl(o.node.Attributes.GetNamedItem("offset").Value.Replace("0x", "&h")))
             End If
 
         Next

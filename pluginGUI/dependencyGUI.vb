@@ -28,17 +28,17 @@ Public Class dependencyGUI
         MemoryAddress = Add
         MStream.Position = MemoryAddress
         fclass = map.reverse(MStream.ReadString(4))
-        Dim fNo As Integer
+        Dim fNameOffset As Integer
         Dim fname As String
-        Dim foffset As Integer
+        Dim fZero As Integer
         Dim fIdent As Integer
 
-        fNo = MStream.ReadInt32
-        foffset = MStream.ReadInt32
+        fNameOffset = MStream.ReadInt32
+        fZero = MStream.ReadInt32
         fIdent = MStream.ReadInt32
 
         ' The second field is treated as a stream position holding a zero-terminated name.
-        MStream.Position = fNo
+        MStream.Position = fNameOffset
         fname = MStream.Read0String
         ' The ident decides first. The class field is only a fallback when the ident is not in the
         ' map, and with neither match no class is selected.
